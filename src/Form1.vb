@@ -166,6 +166,8 @@ Public Class Form1
                 Keyex = "SOFTWARE\Autodesk\AutoCAD\R17.2\ACAD-7001:804\"
             Case "AutoCAD2010"
                 Keyex = "SOFTWARE\\Autodesk\AutoCAD\R18.0\ACAD-8001:804\"
+            Case "AutoCAD2011"
+                Keyex = "SOFTWARE\\Autodesk\AutoCAD\R18.0\ACAD-8001:804\"
         End Select
 
         Return Keyex
@@ -233,7 +235,7 @@ Public Class Form1
             Else
                 ' Only names with the TC_ prefix that AddRegistryKey writes are shown unless "show
                 ' all" is ticked; the box is read only when this list is rebuilt.
-                If (ChaJa.Substring(0, 3) = "TC_") Then
+                If (UCase(ChaJa.Substring(0, 3)) = "TC_") Then
                     ListBox3.Items.Add(ChaJa)
                 End If
 
@@ -281,7 +283,7 @@ Public Class Form1
 
         If Not Key Is Nothing Then
             Label5.Text = Key.GetValue("DESCRIPTION")
-            Label6.Text = Key.GetValue("Loader")
+            Label6.Text = Key.GetValue("loader")
             Label7.Text = ""
             Label8.Text = ""
         End If
