@@ -5,7 +5,6 @@
 Public Class Form1Tests
     Implements IDisposable
 
-    Shared ReadOnly RegistryFolder As String = PointRegistryAtNewFolder()
     Const InstallKey As String = "SOFTWARE\Autodesk\AutoCAD\R18.0\ACAD-8001:804"
     ReadOnly ProgramFolder As String = My.Application.Info.DirectoryPath
     ReadOnly Applications As RegistryKey
@@ -14,11 +13,9 @@ Public Class Form1Tests
     ReadOnly Answerer As New Timer With {.Interval = 100}
     Dim AnswerFolderDialog As Action(Of Form)
 
-    Shared Function PointRegistryAtNewFolder() As String
-        Dim Folder As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
-        Environment.SetEnvironmentVariable("MONO_REGISTRY_PATH", Folder)
-        Return Folder
-    End Function
+    Shared Sub New()
+        Environment.SetEnvironmentVariable("MONO_REGISTRY_PATH", Path.Combine(Path.GetTempPath(), Path.GetRandomFileName()))
+    End Sub
 
     Sub New()
         Dim Install As RegistryKey = Registry.LocalMachine.CreateSubKey(InstallKey)
