@@ -21,6 +21,7 @@ Public Class Form1
     End Sub
 
     Private Sub ListBox2_SelectedValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ListBox2.SelectedValueChanged
+        If ListBox2.SelectedItem Is Nothing Then Exit Sub
         Dim vinfo As FileVersionInfo = FileVersionInfo.GetVersionInfo(Path & "\" & ListBox2.SelectedItem.ToString)
 
         ' Dots become underscores so the file name can form the subkey name, e.g. "Foo.dll" gives
@@ -43,7 +44,8 @@ Public Class Form1
     End Sub
 
     Private Sub AddRegistryKey()
-        ' Any failure below is only recorded in Err, and the message at the end reports it.
+        ' Any failure below is only recorded in Err, and the message at the end reports it, as it
+        ' does when no plug-in key was opened to write into.
         On Error Resume Next
 
         Dim Lm As RegistryKey = My.Computer.Registry.LocalMachine
@@ -53,10 +55,10 @@ Public Class Form1
         Dim Keyex As String = CADKeyPath
         Key = Lm.OpenSubKey(Keyex, True)
 
-        If Not Key Is Nothing Then
+        If Not Key Is Nothing And Not ListBox2.SelectedItem Is Nothing Then
             ' CreateSubKey also opens a key that exists, so adding the same plug-in again
             ' overwrites its values.
-            Key.CreateSubKey("TC_" & ChaJianName)
+            Key.CreateSubKey("TC_" & ChaJianName).Close()
 
             ' Reopens the new key by full path to write into it; CADKeyPath already ends in
             ' "Applications\", so the name joins straight on, e.g. "...\Applications\TC_Foo_dll".
@@ -67,11 +69,13 @@ Public Class Form1
             CKey.SetValue("LoadCtrls", 2, RegistryValueKind.DWord)
             CKey.SetValue("MANAGED", 1, RegistryValueKind.DWord)
             CKey.SetValue("DESCRIPTION", MiaoShu, RegistryValueKind.String)
+            CKey.Close()
+            Key.Close()
 
         End If
 
 
-        If Err.Number > 0 Then
+        If Err.Number > 0 Or CKey Is Nothing Then
             MsgBox("添加失败")
         Else
             MsgBox("添加成功")
@@ -227,6 +231,7 @@ Public Class Form1
 
         Dim LM As RegistryKey = My.Computer.Registry.LocalMachine
         Dim SubKey As RegistryKey = LM.OpenSubKey(Key, False)
+        If SubKey Is Nothing Then Exit Sub
 
         For Each ChaJa In CType(SubKey.GetSubKeyNames(), String())
 
@@ -242,6 +247,7 @@ Public Class Form1
             End If
 
         Next
+        SubKey.Close()
 
 
     End Sub
@@ -286,6 +292,7 @@ Public Class Form1
             Label6.Text = Key.GetValue("loader")
             Label7.Text = ""
             Label8.Text = ""
+            Key.Close()
         End If
 
 

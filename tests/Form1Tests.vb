@@ -107,7 +107,7 @@ Public Class Form1Tests
     End Sub
 
     <Fact>
-    Public Sub AddingWritesPluginKeyAndFailsWithoutVersion()
+    Public Sub AddingWritesPluginKeyAndFailsWithoutVersionOrApplicationsKey()
         Form.Show()
         Form.ListBox2.SelectedItem = "ZenviNia.Tests.dll"
         Form.Button2.PerformClick()
@@ -125,6 +125,11 @@ Public Class Form1Tests
         Assert.Equal(2, Plugin.GetValue("LoadCtrls"))
         Assert.Equal(1, Plugin.GetValue("MANAGED"))
         Assert.Equal("ZenviNia.Tests", Plugin.GetValue("DESCRIPTION"))
+
+        Registry.LocalMachine.OpenSubKey(InstallKey, True).DeleteSubKeyTree("Applications")
+        Form.ListBox1.SelectedItem = "AutoCAD2011"
+        Form.Button2.PerformClick()
+        Assert.Equal({"添加失败", "添加成功", "添加失败"}, Messages)
     End Sub
 
     <Fact>
