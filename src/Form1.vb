@@ -233,7 +233,7 @@ Public Class Form1
         Dim SubKey As RegistryKey = LM.OpenSubKey(Key, False)
         If SubKey Is Nothing Then Exit Sub
 
-        For Each ChaJa In CType(SubKey.GetSubKeyNames(), String())
+        For Each ChaJa In SubKey.GetSubKeyNames()
 
             If CheckBox1.Checked = True Then
                 ListBox3.Items.Add(ChaJa)
