@@ -52,8 +52,7 @@ Public Class Form1
         Dim Key As RegistryKey
         Dim CKey As RegistryKey
 
-        Dim Keyex As String = CADKeyPath
-        Key = Lm.OpenSubKey(Keyex, True)
+        Key = Lm.OpenSubKey(CADKeyPath, True)
 
         If Not Key Is Nothing And Not ListBox2.SelectedItem Is Nothing Then
             ' CreateSubKey also opens a key that exists, so adding the same plug-in again
@@ -62,7 +61,7 @@ Public Class Form1
 
             ' Reopens the new key by full path to write into it; CADKeyPath already ends in
             ' "Applications\", so the name joins straight on, e.g. "...\Applications\TC_Foo_dll".
-            CKey = Lm.OpenSubKey(Keyex & "TC_" & ChaJianName, True)
+            CKey = Lm.OpenSubKey(CADKeyPath & "TC_" & ChaJianName, True)
 
             'Add values
             CKey.SetValue("loader", Path & "\" & ListBox2.SelectedItem.ToString, RegistryValueKind.String)
@@ -258,8 +257,7 @@ Public Class Form1
         Dim Lm As RegistryKey = My.Computer.Registry.LocalMachine
         Dim Key As RegistryKey
 
-        Dim Keyex As String = CADKeyPath
-        Key = Lm.OpenSubKey(Keyex, True)
+        Key = Lm.OpenSubKey(CADKeyPath, True)
 
         If Not Key Is Nothing Then
             ' DeleteSubKey fails on a key that still has subkeys, which shows the failure message.
