@@ -139,9 +139,9 @@ Public Class Form1
             Case 2009
                 Keyex = "SOFTWARE\Autodesk\AutoCAD\R17.2\ACAD-7001:804\"
             Case 2010
-                Keyex = "SOFTWARE\\Autodesk\AutoCAD\R18.0\ACAD-8001:804"
+                Keyex = "SOFTWARE\Autodesk\AutoCAD\R18.0\ACAD-8001:804"
             Case 2011
-                Keyex = "SOFTWARE\\Autodesk\AutoCAD\R18.0\ACAD-8001:804"
+                Keyex = "SOFTWARE\Autodesk\AutoCAD\R18.0\ACAD-8001:804"
         End Select
 
         ' Opened read-only; a missing key means that version is not installed and gives "".
@@ -168,9 +168,9 @@ Public Class Form1
             Case "AutoCAD2009"
                 Keyex = "SOFTWARE\Autodesk\AutoCAD\R17.2\ACAD-7001:804\"
             Case "AutoCAD2010"
-                Keyex = "SOFTWARE\\Autodesk\AutoCAD\R18.0\ACAD-8001:804\"
+                Keyex = "SOFTWARE\Autodesk\AutoCAD\R18.0\ACAD-8001:804\"
             Case "AutoCAD2011"
-                Keyex = "SOFTWARE\\Autodesk\AutoCAD\R18.0\ACAD-8001:804\"
+                Keyex = "SOFTWARE\Autodesk\AutoCAD\R18.0\ACAD-8001:804\"
         End Select
 
         Return Keyex
