@@ -117,9 +117,6 @@ Public Class Form1Tests
         Form.ListBox1.SelectedItem = "AutoCAD2010"
         Form.Button2.PerformClick()
         Assert.Equal({"添加失败", "添加成功"}, Messages)
-        ' Mono's registry writes a changed key to its files some seconds later, and a key opened
-        ' by another path reads those files.
-        Threading.Thread.Sleep(4000)
         Dim Plugin As RegistryKey = Applications.OpenSubKey("TC_ZenviNia_Tests_dll")
         Assert.Equal(ProgramFolder & "\ZenviNia.Tests.dll", Plugin.GetValue("loader"))
         Assert.Equal(2, Plugin.GetValue("LoadCtrls"))
